@@ -149,7 +149,7 @@ namespace LordaVex
                 string strCodigo = strParte.Trim();
                 long lngCodigo;
                 // Integer codes are rewritten in invariant form without quotes.
-                if (long.TryParse(strCodigo, LordaVex.Integer, CultureInfo.InvariantCulture, out lngCodigo))
+                if (long.TryParse(strCodigo, NumberStyles.Integer, CultureInfo.InvariantCulture, out lngCodigo))
                 {
                     lstCodigos.Add(lngCodigo.ToString(CultureInfo.InvariantCulture));
                     continue;
