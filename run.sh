@@ -67,7 +67,7 @@ http {
 CONF
   nginx -c "$RUN/nginx-$port.conf"
   for _ in $(seq 60); do
-    curl -s -o /dev/null "http://127.0.0.1:$port/login.ashx" && return 0
+    curl -sf -o /dev/null "http://127.0.0.1:$port/login.ashx" && return 0
     sleep 1
   done
   echo "the site on port $port did not answer" >&2

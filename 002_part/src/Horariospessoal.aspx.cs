@@ -1,3 +1,4 @@
+using System;
 using System.Web;
 using System.Web.Security;
 using System.Web.UI;
@@ -10,6 +11,26 @@ using Microsoft.VisualBasic;
 
 public partial class Horariospessoal : System.Web.UI.Page
 {
+    /// <summary>
+    /// On the first request each day checkbox shows its day number in the current month; days past
+    /// the month's end are hidden, and the days that ProximoDiaUtil skips (Saturday, Sunday) show red.
+    /// </summary>
+    protected void Page_Load(object sender, EventArgs e)
+    {
+        if (IsPostBack)
+            return;
+        DateTime dtInicio = new DateTime(DateTime.Today.Year, DateTime.Today.Month, 1);
+        for (int intDia = 1; intDia <= 31; intDia++)
+        {
+            CheckBox chkDia = (CheckBox)FindControl("ChkDia" + intDia);
+            DateTime dtDia = dtInicio.AddDays(intDia - 1);
+            chkDia.Text = intDia.ToString();
+            chkDia.Visible = dtDia.Month == dtInicio.Month;
+            if (chkDia.Visible && LordaVex.FuncoesWeb.ProximoDiaUtil(dtDia.AddDays(-1), false) != dtDia)
+                ChkDiaCor(chkDia.Text, 255);
+        }
+    }
+
     
     /// <summary>
     /// Finds the first day checkbox, in order ChkDia1 to ChkDia31, whose caption contains strDia,
