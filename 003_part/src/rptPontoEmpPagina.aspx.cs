@@ -1,3 +1,5 @@
+using System;
+using System.Data;
 using System.Web;
 using System.Web.Security;
 using System.Web.UI;
@@ -7,9 +9,86 @@ using System.Web.UI.HtmlControls;
 using System.Security.Cryptography;
 using System.Data.SqlClient;
 using System.Drawing;
+using LordaVex.DAL.OLEDB;
 
 public partial class relatorios_rptPontoEmpPagina : System.Web.UI.Page
 {
+    private Label _lblTitulo11;
+    private GridView _grdDados11;
+    private Panel _pnlNumeroEmpregado11;
+    private Label _lbl_Titulo12;
+    private System.Web.UI.WebControls.Image _ImgCabecalho12;
+    private Label _lblNomeEmpresa12;
+    private Label _lblCronos12;
+    private Label _lblTitulo12;
+    private GridView _grdDados12;
+    private Panel _pnlNumeroEmpregado12;
+    private Label _lbl_Titulo13;
+    private System.Web.UI.WebControls.Image _ImgCabecalho13;
+    private Label _lblNomeEmpresa13;
+    private Label _lblCronos13;
+    private Label _lblTitulo13;
+    private GridView _grdDados13;
+    private Panel _pnlNumeroEmpregado13;
+    private Label _lbl_Titulo14;
+    private System.Web.UI.WebControls.Image _ImgCabecalho14;
+    private Label _lblNomeEmpresa14;
+    private Label _lblCronos14;
+    private Label _lblTitulo14;
+    private GridView _grdDados14;
+    private Panel _pnlNumeroEmpregado14;
+    private Label _lbl_Titulo15;
+    private System.Web.UI.WebControls.Image _ImgCabecalho15;
+    private Label _lblNomeEmpresa15;
+    private Label _lblCronos15;
+    private Label _lblTitulo15;
+    private GridView _grdDados15;
+    private Panel _pnlNumeroEmpregado15;
+    private Label _lbl_Titulo16;
+    private System.Web.UI.WebControls.Image _ImgCabecalho16;
+    private Label _lblNomeEmpresa16;
+    private Label _lblCronos16;
+    private Label _lblTitulo16;
+    private GridView _grdDados16;
+    private Panel _pnlNumeroEmpregado16;
+    private Label _lbl_Titulo17;
+    private System.Web.UI.WebControls.Image _ImgCabecalho17;
+    private Label _lblNomeEmpresa17;
+    private Label _lblCronos17;
+    private Label _lblTitulo17;
+    private GridView _grdDados17;
+    private Panel _pnlNumeroEmpregado17;
+    private Label _lbl_Titulo18;
+    private System.Web.UI.WebControls.Image _ImgCabecalho18;
+    private Label _lblNomeEmpresa18;
+    private Label _lblCronos18;
+    private Label _lblTitulo18;
+    private GridView _grdDados18;
+    private Panel _pnlNumeroEmpregado18;
+    private Label _lbl_Titulo19;
+    private System.Web.UI.WebControls.Image _ImgCabecalho19;
+    private Label _lblNomeEmpresa19;
+    private Label _lblCronos19;
+    private Label _lblTitulo19;
+    private GridView _grdDados19;
+    private Panel _pnlNumeroEmpregado19;
+    private Label _lbl_Titulo20;
+    private System.Web.UI.WebControls.Image _ImgCabecalho20;
+    private Label _lblNomeEmpresa20;
+    private Label _lblCronos20;
+    private Label _lblTitulo20;
+    private GridView _grdDados20;
+    private Panel _pnlNumeroEmpregado20;
+    private Label _lbl_Titulo21;
+    private System.Web.UI.WebControls.Image _ImgCabecalho21;
+    private Label _lblNomeEmpresa21;
+    private Label _lblCronos21;
+    private Label _lblTitulo21;
+    private GridView _grdDados21;
+    private Panel _pnlNumeroEmpregado21;
+    private Label _lbl_Titulo22;
+    private System.Web.UI.WebControls.Image _ImgCabecalho22;
+
     /// <summary>
     /// The first block has a title label, grid and employee-number panel here. Its header image,
     /// company name and lblCronos label are not declared in this class, unlike every block from 12
@@ -597,5 +676,246 @@ public partial class relatorios_rptPontoEmpPagina : System.Web.UI.Page
     {
         get { return _ImgCabecalho22; }
         set { _ImgCabecalho22 = value; }
+    }
+
+    private int intFiltro;
+    private DateTime dtDataInicio;
+    private DateTime dtDataFim;
+
+    /// <summary>
+    /// As in rptPontoResumoMensalEmpPagina: the filter and period come from LordaVex.Variaveis, the
+    /// end date is now when unset, and the report is built before the print script is written.
+    /// </summary>
+    protected void Page_Load(object sender, EventArgs e)
+    {
+        intFiltro = LordaVex.Variaveis.LerintFiltro();
+        dtDataInicio = LordaVex.Variaveis.LerDataInicio();
+        dtDataFim = LordaVex.Variaveis.LerDataFim();
+
+        if (DateTime.Compare(dtDataFim, DateTime.MinValue) == 0)
+        { dtDataFim = DateTime.Now; }
+
+        Imprimir();
+
+        Response.Write("<script language='javascript'> window.print() </script>");
+    }
+
+    /// <summary>
+    /// Fills one block per employee of the saved filter intFiltro (all when it is 0), in number
+    /// order, over blocks 11 to 32; the blocks left without an employee are hidden.
+    /// </summary>
+    private void Imprimir()
+    {
+        Panel[] pnlBlocos =
+        {
+            pnlNumeroEmpregado11, pnlNumeroEmpregado12, pnlNumeroEmpregado13, pnlNumeroEmpregado14,
+            pnlNumeroEmpregado15, pnlNumeroEmpregado16, pnlNumeroEmpregado17, pnlNumeroEmpregado18,
+            pnlNumeroEmpregado19, pnlNumeroEmpregado20, pnlNumeroEmpregado21, pnlNumeroEmpregado22,
+            pnlNumeroEmpregado23, pnlNumeroEmpregado24, pnlNumeroEmpregado25, pnlNumeroEmpregado26,
+            pnlNumeroEmpregado27, pnlNumeroEmpregado28, pnlNumeroEmpregado29, pnlNumeroEmpregado30,
+            pnlNumeroEmpregado31, pnlNumeroEmpregado32
+        };
+        Label[] lblTitulos =
+        {
+            lblTitulo11, lblTitulo12, lblTitulo13, lblTitulo14, lblTitulo15, lblTitulo16, lblTitulo17,
+            lblTitulo18, lblTitulo19, lblTitulo20, lblTitulo21, lblTitulo22, lblTitulo23, lblTitulo24,
+            lblTitulo25, lblTitulo26, lblTitulo27, lblTitulo28, lblTitulo29, lblTitulo30, lblTitulo31,
+            lblTitulo32
+        };
+        GridView[] grdBlocos =
+        {
+            grdDados11, grdDados12, grdDados13, grdDados14, grdDados15, grdDados16, grdDados17, grdDados18,
+            grdDados19, grdDados20, grdDados21, grdDados22, grdDados23, grdDados24, grdDados25, grdDados26,
+            grdDados27, grdDados28, grdDados29, grdDados30, grdDados31, grdDados32
+        };
+        // Block 11 has no header of its own (see lblTitulo11).
+        Label[] lbl_Titulos =
+        {
+            null, lbl_Titulo12, lbl_Titulo13, lbl_Titulo14, lbl_Titulo15, lbl_Titulo16, lbl_Titulo17,
+            lbl_Titulo18, lbl_Titulo19, lbl_Titulo20, lbl_Titulo21, lbl_Titulo22, lbl_Titulo23,
+            lbl_Titulo24, lbl_Titulo25, lbl_Titulo26, lbl_Titulo27, lbl_Titulo28, lbl_Titulo29,
+            lbl_Titulo30, lbl_Titulo31, lbl_Titulo32
+        };
+        System.Web.UI.WebControls.Image[] imgCabecalhos =
+        {
+            null, ImgCabecalho12, ImgCabecalho13, ImgCabecalho14, ImgCabecalho15, ImgCabecalho16,
+            ImgCabecalho17, ImgCabecalho18, ImgCabecalho19, ImgCabecalho20, ImgCabecalho21, ImgCabecalho22,
+            ImgCabecalho23, ImgCabecalho24, ImgCabecalho25, ImgCabecalho26, ImgCabecalho27, ImgCabecalho28,
+            ImgCabecalho29, ImgCabecalho30, ImgCabecalho31, ImgCabecalho32
+        };
+        Label[] lblEmpresas =
+        {
+            null, lblNomeEmpresa12, lblNomeEmpresa13, lblNomeEmpresa14, lblNomeEmpresa15, lblNomeEmpresa16,
+            lblNomeEmpresa17, lblNomeEmpresa18, lblNomeEmpresa19, lblNomeEmpresa20, lblNomeEmpresa21,
+            lblNomeEmpresa22, lblNomeEmpresa23, lblNomeEmpresa24, lblNomeEmpresa25, lblNomeEmpresa26,
+            lblNomeEmpresa27, lblNomeEmpresa28, lblNomeEmpresa29, lblNomeEmpresa30, lblNomeEmpresa31,
+            lblNomeEmpresa32
+        };
+        Label[] lblCronosBlocos =
+        {
+            null, lblCronos12, lblCronos13, lblCronos14, lblCronos15, lblCronos16, lblCronos17,
+            lblCronos18, lblCronos19, lblCronos20, lblCronos21, lblCronos22, lblCronos23, lblCronos24,
+            lblCronos25, lblCronos26, lblCronos27, lblCronos28, lblCronos29, lblCronos30, lblCronos31,
+            lblCronos32
+        };
+
+        string strFiltro = "";
+        if (intFiltro != 0)
+        {
+            strFiltro = LordaVex.FuncoesWeb.CriaFiltro(intFiltro, new string[7], "", "");
+            if (LordaVex.FuncoesWeb.LerWebConfig("ConnStr").Contains("sqloledb"))
+                strFiltro = LordaVex.FuncoesWeb.StrTran(strFiltro, "#", "'", 0, 0);
+        }
+        DataTable rsEmpregados = LigacaoFastOLEDB.FastExecReader("SELECT NumeroEmpregado, Nome FROM Pessoal" + (strFiltro == "" ? "" : " WHERE " + strFiltro) + " ORDER BY NumeroEmpregado");
+
+        string strTitulo = "Registo de Ponto de " + dtDataInicio.ToString("dd-MM-yyyy") + " a " + dtDataFim.ToString("dd-MM-yyyy");
+        string strNomeEmpresa = Convert.ToString(LordaVex.FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "NomeEmpresa", "Not NomeEmpresa Is Null", ""));
+
+        for (int i = 0; i < pnlBlocos.Length; i++)
+        {
+            if (i >= rsEmpregados.Rows.Count)
+            {
+                pnlBlocos[i].Visible = false;
+                continue;
+            }
+            DataRow rsEmpregado = rsEmpregados.Rows[i];
+            lblTitulos[i].Text = rsEmpregado["NumeroEmpregado"] + " - " + rsEmpregado["Nome"];
+            grdBlocos[i].DataSource = LigacaoFastOLEDB.FastExecReader("SELECT Data, dbo.DiaSemana(DatePart(dw, Data)) As DiaSemana, TipoHora, Horas FROM HorasEmpregado WHERE NumeroEmpregado=? And Data>=? And Data<=? ORDER BY Data, DataInicio",
+                rsEmpregado["NumeroEmpregado"], dtDataInicio, dtDataFim);
+            grdBlocos[i].DataBind();
+            if (i > 0)
+            {
+                lbl_Titulos[i].Text = strTitulo;
+                imgCabecalhos[i].ImageUrl = "~/imagens/vazio.gif";
+                lblEmpresas[i].Text = strNomeEmpresa;
+                lblCronosBlocos[i].Text = DateTime.Now.ToString("dd-MM-yyyy HH:mm");
+            }
+        }
+    }
+
+    /// <summary>
+    /// Styles a data row of any block's grid: the date as dd-MM-yyyy, the hours as h:mm, and the
+    /// absence rows (TipoHora 1) in red.
+    /// </summary>
+    private void FormatarLinha(GridViewRow linha)
+    {
+        if (linha.RowType != DataControlRowType.DataRow)
+            return;
+        DataRowView rs = (DataRowView)linha.DataItem;
+        TimeSpan tsHoras = (TimeSpan)rs["Horas"];
+        linha.Cells[0].Text = Convert.ToDateTime(rs["Data"]).ToString("dd-MM-yyyy");
+        linha.Cells[3].Text = tsHoras.Hours + ":" + tsHoras.Minutes.ToString("00");
+        if (Convert.ToInt32(rs["TipoHora"]) == 1)
+            linha.ForeColor = Color.Red;
+    }
+
+    protected void grdDados11_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados12_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados13_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados14_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados15_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados16_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados17_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados18_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados19_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados20_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados21_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados22_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados23_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados24_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados25_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados26_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados27_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados28_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados29_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados30_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados31_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados32_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
     }
 }

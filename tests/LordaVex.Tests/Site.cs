@@ -22,8 +22,9 @@ namespace LordaVex.Tests
         /// <summary>A client signed in through the sign-in stand-in as employee numero.</summary>
         public static HttpClient SignIn(long numero)
         {
-            HttpClient client = new HttpClient(new HttpClientHandler { CookieContainer = new CookieContainer() }) { BaseAddress = new Uri(Url) };
-            client.PostAsync("login.ashx", new FormUrlEncodedContent(new Dictionary<string, string> { { "NumeroEmpregado", numero.ToString() } })).Result.EnsureSuccessStatusCode();
+            HttpClient client = new HttpClient(new HttpClientHandler { CookieContainer = new CookieContainer(), AllowAutoRedirect = false }) { BaseAddress = new Uri(Url) };
+            HttpResponseMessage response = client.PostAsync("login.ashx", new FormUrlEncodedContent(new Dictionary<string, string> { { "NumeroEmpregado", numero.ToString() } })).Result;
+            Assert.Equal(HttpStatusCode.Found, response.StatusCode);
             return client;
         }
 
