@@ -1,4 +1,5 @@
 using System;
+using System.Data;
 using System.Web;
 using System.Web.Security;
 using System.Web.UI;
@@ -9,9 +10,79 @@ using System.Data.Odbc;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using LordaVex;
+using LordaVex.DAL.OLEDB;
 
 public partial class relatorios_rptPontoResumoMensalEmpPagina : System.Web.UI.Page
 {
+    private Panel _pnlNumeroEmpregado48;
+    private System.Web.UI.WebControls.Image _ImgCabecalho49;
+    private Label _lblNomeEmpresa49;
+    private Label _lblCronos49;
+    private Label _lblTitulo49;
+    private Label _RotuloEmpregado49;
+    private Label _lblNumeroEmpregado49;
+    private Label _RotuloSeparador49;
+    private Label _lblNome49;
+    private Label _RotuloCentroCusto49;
+    private Label _lblCentroCusto49;
+    private Label _RotuloOficina49;
+    private Label _lblOficina49;
+    private Label _RotuloAdmissao49;
+    private Label _lblAdmissao49;
+    private GridView _grdDados49;
+    private Label _RotuloHorasPrevistas49;
+    private Label _lblHorasPrevistas49;
+    private Label _RotuloHorasTrabalhadas49;
+    private Label _lblHorasTrabalhadas49;
+    private Label _RotuloHorasSaldo49;
+    private Label _lblHorasSaldo49;
+    private GridView _grdDadosFaltas49;
+    private GridView _grdDadosExtras49;
+    private Label _RotuloTexto49;
+    private Label _RotuloAssinatura49;
+    private Panel _pnlRodapeTotais49;
+    private Panel _pnlNumeroEmpregado49;
+    private System.Web.UI.WebControls.Image _ImgCabecalho50;
+    private Label _lblNomeEmpresa50;
+    private Label _lblCronos50;
+    private Label _lblTitulo50;
+    private Label _RotuloEmpregado50;
+    private Label _lblNumeroEmpregado50;
+    private Label _RotuloSeparador50;
+    private Label _lblNome50;
+    private Label _RotuloCentroCusto50;
+    private Label _lblCentroCusto50;
+    private Label _RotuloOficina50;
+    private Label _lblOficina50;
+    private Label _RotuloAdmissao50;
+    private Label _lblAdmissao50;
+    private GridView _grdDados50;
+    private Label _RotuloHorasPrevistas50;
+    private Label _lblHorasPrevistas50;
+    private Label _RotuloHorasTrabalhadas50;
+    private Label _lblHorasTrabalhadas50;
+    private Label _RotuloHorasSaldo50;
+    private Label _lblHorasSaldo50;
+    private GridView _grdDadosFaltas50;
+    private GridView _grdDadosExtras50;
+    private Label _RotuloTexto50;
+    private Label _RotuloAssinatura50;
+    private Panel _pnlRodapeTotais50;
+    private Panel _pnlNumeroEmpregado50;
+    private HtmlForm _form1;
+
+    private int intFiltro;
+    private int intOcultarHorasWeb;
+    private int intOcultarSaldoWeb;
+    private DateTime dtDataInicio;
+    private DateTime dtDataFim;
+    private DateTime dtDataInicioProcessamento;
+    private System.Drawing.Color corFalta;
+    private System.Drawing.Color corFimSemana;
+    private string strNomeEmpresa;
+    private string strCodigosFaltaCompensacao;
+    private int intPeriodicidadeCompensacao;
+
     /// <summary>
     /// The controls with suffixes 49 and 50 form two parallel sets of the same report layout, each
     /// with its own header, totals, absence and overtime grids, and signature area.
@@ -425,4 +496,158 @@ public partial class relatorios_rptPontoResumoMensalEmpPagina : System.Web.UI.Pa
 
     }
 
+    /// <summary>
+    /// The colours that the grids paint absence rows and weekend days with.
+    /// </summary>
+    private void InicializarCores()
+    {
+        corFalta = System.Drawing.Color.Red;
+        corFimSemana = System.Drawing.Color.LightGray;
+    }
+
+    /// <summary>
+    /// Fills blocks 49 and 50 with the first two employees of the saved filter intFiltro (all when
+    /// it is 0), in number order; a block left without one is hidden.
+    /// </summary>
+    private void Imprimir()
+    {
+        string strFiltro = "";
+        if (intFiltro != 0)
+        {
+            strFiltro = LordaVex.FuncoesWeb.CriaFiltro(intFiltro, new string[7], "", "");
+            if (Strings.InStr(LordaVex.FuncoesWeb.LerWebConfig("ConnStr"), "sqloledb", CompareMethod.Binary) != 0)
+                strFiltro = LordaVex.FuncoesWeb.StrTran(strFiltro, "#", "'", 0, 0);
+        }
+        DataTable rsEmpregados = LigacaoFastOLEDB.FastExecReader("SELECT NumeroEmpregado, Nome, Oficina, DataAdmissao, (SELECT Descricao FROM CentroCusto WHERE CentroCusto.CentroCusto=Pessoal.CentroCusto) As DescricaoCentroCusto FROM Pessoal"
+            + (strFiltro == "" ? "" : " WHERE " + strFiltro) + " ORDER BY NumeroEmpregado");
+
+        strNomeEmpresa = Convert.ToString(LordaVex.FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "NomeEmpresa", "Not NomeEmpresa Is Null", ""));
+        // Unset, no absence code is compensated ("(0)"): an empty list would break the balance's SQL.
+        strCodigosFaltaCompensacao = Convert.ToString(LordaVex.FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "CodigosFaltaCompensacao", "Not CodigosFaltaCompensacao Is Null", "(0)"));
+        intPeriodicidadeCompensacao = Convert.ToInt32(LordaVex.FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "PeriodicidadeCompensacao", "Not PeriodicidadeCompensacao Is Null", 1));
+
+        if (rsEmpregados.Rows.Count > 0)
+            ImprimirBloco(rsEmpregados.Rows[0],
+                ImgCabecalho49, lblNomeEmpresa49, lblCronos49, lblTitulo49, lblNumeroEmpregado49,
+                lblNome49, lblCentroCusto49, lblOficina49, lblAdmissao49, grdDados49, lblHorasPrevistas49,
+                lblHorasTrabalhadas49, RotuloHorasSaldo49, lblHorasSaldo49, grdDadosFaltas49,
+                grdDadosExtras49, RotuloTexto49, RotuloAssinatura49, pnlRodapeTotais49);
+        else
+            pnlNumeroEmpregado49.Visible = false;
+        if (rsEmpregados.Rows.Count > 1)
+            ImprimirBloco(rsEmpregados.Rows[1],
+                ImgCabecalho50, lblNomeEmpresa50, lblCronos50, lblTitulo50, lblNumeroEmpregado50,
+                lblNome50, lblCentroCusto50, lblOficina50, lblAdmissao50, grdDados50, lblHorasPrevistas50,
+                lblHorasTrabalhadas50, RotuloHorasSaldo50, lblHorasSaldo50, grdDadosFaltas50,
+                grdDadosExtras50, RotuloTexto50, RotuloAssinatura50, pnlRodapeTotais50);
+        else
+            pnlNumeroEmpregado50.Visible = false;
+    }
+
+    /// <summary>
+    /// Fills one employee's block: header, employee data, his rows in the period, the totals and
+    /// balance (hidden as OcultarHorasWeb and OcultarSaldoWeb say), absence and extra hours by
+    /// code, and the declaration with its signature line.
+    /// </summary>
+    private void ImprimirBloco(DataRow rsEmpregado, System.Web.UI.WebControls.Image ImgCabecalho, Label lblNomeEmpresa,
+        Label lblCronos, Label lblTitulo, Label lblNumeroEmpregado, Label lblNome, Label lblCentroCusto, Label lblOficina,
+        Label lblAdmissao, GridView grdDados, Label lblHorasPrevistas, Label lblHorasTrabalhadas, Label RotuloHorasSaldo,
+        Label lblHorasSaldo, GridView grdDadosFaltas, GridView grdDadosExtras, Label RotuloTexto, Label RotuloAssinatura,
+        Panel pnlRodapeTotais)
+    {
+        long lngNumeroEmpregado = Convert.ToInt64(rsEmpregado["NumeroEmpregado"]);
+
+        ImgCabecalho.ImageUrl = "~/imagens/vazio.gif";
+        lblNomeEmpresa.Text = strNomeEmpresa;
+        lblCronos.Text = DateAndTime.Now.ToString("dd-MM-yyyy HH:mm");
+        lblTitulo.Text = "Resumo Mensal de Ponto de " + dtDataInicio.ToString("dd-MM-yyyy") + " a " + dtDataFim.ToString("dd-MM-yyyy");
+        lblNumeroEmpregado.Text = lngNumeroEmpregado.ToString();
+        lblNome.Text = Convert.ToString(rsEmpregado["Nome"]);
+        lblCentroCusto.Text = Convert.ToString(rsEmpregado["DescricaoCentroCusto"]);
+        lblOficina.Text = Convert.ToString(rsEmpregado["Oficina"]);
+        if (!Information.IsDBNull(rsEmpregado["DataAdmissao"]))
+            lblAdmissao.Text = Convert.ToDateTime(rsEmpregado["DataAdmissao"]).ToString("dd-MM-yyyy");
+
+        DataTable rsHoras = LigacaoFastOLEDB.FastExecReader("SELECT Data, dbo.DiaSemana(DatePart(dw, Data)) As DiaSemana, TipoHora, Horas FROM HorasEmpregado WHERE NumeroEmpregado=? And Data>=? And Data<=? ORDER BY Data, DataInicio",
+            lngNumeroEmpregado, dtDataInicio, dtDataFim);
+        grdDados.DataSource = rsHoras;
+        grdDados.DataBind();
+
+        // Planned: normal (0) plus absence (1); worked: normal plus extra (2, 3).
+        int intPrevistas = 0, intTrabalhadas = 0;
+        foreach (DataRow rsHora in rsHoras.Rows)
+        {
+            TimeSpan tsHoras = (TimeSpan)rsHora["Horas"];
+            int intTipo = Convert.ToInt32(rsHora["TipoHora"]);
+            if (intTipo == 0 || intTipo == 1)
+                intPrevistas += tsHoras.Hours * 60 + tsHoras.Minutes;
+            if (intTipo == 0 || intTipo == 2 || intTipo == 3)
+                intTrabalhadas += tsHoras.Hours * 60 + tsHoras.Minutes;
+        }
+        lblHorasPrevistas.Text = HorasMinutos(intPrevistas);
+        lblHorasTrabalhadas.Text = HorasMinutos(intTrabalhadas);
+        lblHorasSaldo.Text = LordaVex.FuncoesWeb.SaldoAcumuladoBH(lngNumeroEmpregado, dtDataInicioProcessamento, dtDataFim, strCodigosFaltaCompensacao, intPeriodicidadeCompensacao);
+
+        grdDadosFaltas.DataSource = HorasPorCodigo(lngNumeroEmpregado, "CodigoFalta", "1", "Falta");
+        grdDadosFaltas.DataBind();
+        grdDadosExtras.DataSource = HorasPorCodigo(lngNumeroEmpregado, "CodigoExtra", "2, 3", "Extra");
+        grdDadosExtras.DataBind();
+
+        RotuloTexto.Text = "Declaro que os registos acima correspondem ao meu tempo de trabalho no período indicado.";
+        RotuloAssinatura.Text = "Assinatura: ________________________________________";
+
+        pnlRodapeTotais.Visible = intOcultarHorasWeb != 1;
+        RotuloHorasSaldo.Visible = intOcultarSaldoWeb != 1;
+        lblHorasSaldo.Visible = intOcultarSaldoWeb != 1;
+    }
+
+    /// <summary>
+    /// The employee's hours of the types strTipos in the period, summed by the field strCodigo,
+    /// as a table of the code (column strColuna) and the hours as h:mm.
+    /// </summary>
+    private DataTable HorasPorCodigo(long lngNumeroEmpregado, string strCodigo, string strTipos, string strColuna)
+    {
+        DataTable rs = LigacaoFastOLEDB.FastExecReader("SELECT " + strCodigo + ", Sum(DatePart(HOUR ,Horas) * 60 + DatePart(MINUTE ,Horas)) FROM HorasEmpregado WHERE NumeroEmpregado=? And TipoHora In (" + strTipos + ") And Data>=? And Data<=? GROUP BY " + strCodigo + " ORDER BY " + strCodigo,
+            lngNumeroEmpregado, dtDataInicio, dtDataFim);
+        DataTable dt = new DataTable();
+        dt.Columns.Add(strColuna);
+        dt.Columns.Add("Horas");
+        foreach (DataRow r in rs.Rows)
+            dt.Rows.Add(r[0], HorasMinutos(Convert.ToInt32(r[1])));
+        return dt;
+    }
+
+    private static string HorasMinutos(int intMinutos)
+    {
+        return (intMinutos / 60) + ":" + (intMinutos % 60).ToString("00");
+    }
+
+    protected void grdDados49_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    protected void grdDados50_RowDataBound(object sender, GridViewRowEventArgs e)
+    {
+        FormatarLinha(e.Row);
+    }
+
+    /// <summary>
+    /// Shows the date as dd-MM-yyyy and the hours as h:mm, and paints weekend days and absence
+    /// rows (TipoHora 1) with the colours InicializarCores set.
+    /// </summary>
+    private void FormatarLinha(GridViewRow linha)
+    {
+        if (linha.RowType != DataControlRowType.DataRow)
+            return;
+        DataRowView rs = (DataRowView)linha.DataItem;
+        DateTime dtData = Convert.ToDateTime(rs["Data"]);
+        TimeSpan tsHoras = (TimeSpan)rs["Horas"];
+        linha.Cells[0].Text = dtData.ToString("dd-MM-yyyy");
+        linha.Cells[3].Text = HorasMinutos(tsHoras.Hours * 60 + tsHoras.Minutes);
+        if (dtData.DayOfWeek == DayOfWeek.Saturday || dtData.DayOfWeek == DayOfWeek.Sunday)
+            linha.BackColor = corFimSemana;
+        if (Convert.ToInt32(rs["TipoHora"]) == 1)
+            linha.ForeColor = corFalta;
+    }
 }
