@@ -7,8 +7,8 @@ Imports LordaVex.DAL.OLEDB
 Partial Public Class Refeicoes
     Inherits System.Web.UI.Page
 
-    Private login As LordaVex.Classes.login
-    Private permissoes As LordaVex.Classes.Permissoes
+    Private login As New LordaVex.Classes.login
+    Private permissoes As New LordaVex.Classes.Permissoes
 
     Public Const IndexTipoRefeicao = 11
 
@@ -92,10 +92,10 @@ Fim:
         cboRefeicao.DataSource = LigacaoFastOLEDB.FastExecReader(strSQL)
         cboRefeicao.DataBind()
 
-        cboRefeicao.DataValueField = "Refeicao"
-        cboRefeicao.DataTextField = "Abreviatura"
-        cboRefeicao.DataSource = LigacaoFastOLEDB.FastExecReader(strSQL)
-        cboRefeicao.DataBind()
+        cboProximaRefeicao.DataValueField = "Refeicao"
+        cboProximaRefeicao.DataTextField = "Abreviatura"
+        cboProximaRefeicao.DataSource = LigacaoFastOLEDB.FastExecReader(strSQL)
+        cboProximaRefeicao.DataBind()
 
 Fim:
     End Sub
@@ -165,8 +165,8 @@ Fim:
 
             If cboProximaRefeicao.SelectedValue <> "" Then
                 strSQL = "NumeroEmpregado, TipoRefeicao, Data, DataHora, Refeicao, Efectuada"
-                strStringFinal = strStringFinal & CLng(cboUtenteRefeicao.SelectedValue) & ", " & CLng(cboTipoRefeicao.SelectedValue) & ", '" & Format(Now, "yyyy-MM-dd") & "', " & _
-                    Format(Now, "yyyy-MM-dd HH:mm:ss") & ", " & CLng(cboRefeicao.SelectedValue) & ", 0"
+                strStringFinal = CLng(cboUtenteRefeicao.SelectedValue) & ", " & CLng(cboTipoRefeicao.SelectedValue) & ", '" & Format(Now, "yyyy-MM-dd") & "', '" & _
+                    Format(Now, "yyyy-MM-dd HH:mm:ss") & "', " & CLng(cboProximaRefeicao.SelectedValue) & ", 0"
 
                 strString = "Insert Into RefeicoesUtente(" & strSQL & ") Values(" & strStringFinal & ")"
                 lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strString)
@@ -333,14 +333,14 @@ Fim:
 
     Public Function InicializarDataProximaRefeicao() As Date
         Dim dat As Date
-        dat = CDate(FuncoesWeb.LerCampoTabela("SisConfiguracao", "DataProximaRefeicao", "Codigo=1", Now))
+        dat = CDate(FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "DataProximaRefeicao", "Codigo=1", Now))
 
         If dat > Now Then
             InicializarDataProximaRefeicao = ProximoDiaUtil(DateAdd(DateInterval.Day, 7, Now()), False)
         Else
             InicializarDataProximaRefeicao = ProximoDiaUtil(Now(), False)
         End If
-        FuncoesWeb.AlteraCampoTabela("SisConfiguracao", "DataProximaRefeicao", InicializarDataProximaRefeicao, "Codigo=1")
+        FuncoesWeb.AlteraCampoTabela("sisConfiguracaoGeral", "DataProximaRefeicao", InicializarDataProximaRefeicao, "Codigo=1")
     End Function
 
     Public Function dataProximaRefeicao() As Date

@@ -14,6 +14,52 @@ Partial Public Class Refeicoes
     Protected WithEvents cboPaginacaoTipo As System.Web.UI.WebControls.DropDownList
     Protected WithEvents btnGravarOpoes As System.Web.UI.WebControls.ImageButton
     Protected WithEvents pnlOpcoesRodape As System.Web.UI.WebControls.Panel
+    Protected WithEvents btnExcel As System.Web.UI.WebControls.ImageButton
+    Protected WithEvents btnWord As System.Web.UI.WebControls.ImageButton
+    Protected WithEvents btnImprimir As System.Web.UI.WebControls.ImageButton
+    Protected WithEvents lblAccao As System.Web.UI.WebControls.Label
+    Protected WithEvents pnlBotoes As System.Web.UI.WebControls.Panel
+    Protected WithEvents pnlFiltros As System.Web.UI.WebControls.Panel
+    Protected WithEvents txtFiltro As System.Web.UI.WebControls.TextBox
+    Protected WithEvents txtFiltroValor1 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents txtFiltroValor2 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents txtFiltroValor3 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents txtFiltroValor4 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents txtFiltroValor5 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents txtFiltroValor6 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents grdDadosRefeicoesUtente As System.Web.UI.WebControls.GridView
+    Protected WithEvents pnlEditRefeicao As System.Web.UI.WebControls.Panel
+    Protected WithEvents RotuloRefeicoes As System.Web.UI.WebControls.Label
+    Protected WithEvents RotuloRefeicao As System.Web.UI.WebControls.Label
+    Protected WithEvents RotuloProximaRefeicao As System.Web.UI.WebControls.Label
+    Protected WithEvents RotuloDataProximaRefeicao As System.Web.UI.WebControls.Label
+    Protected WithEvents txtDataProximaRefeicao As System.Web.UI.WebControls.TextBox
+    Protected WithEvents cboTabela As System.Web.UI.WebControls.DropDownList
+    Protected WithEvents txtTabelaAuxiliarCodigo As System.Web.UI.WebControls.TextBox
+    Protected WithEvents txtTabelaAuxiliarDescricao As System.Web.UI.WebControls.TextBox
+    Protected WithEvents pnlTabelasAuxiliares As System.Web.UI.WebControls.Panel
+    Protected WithEvents lnkTabelaAuxiliarGravar As System.Web.UI.WebControls.LinkButton
+    Protected WithEvents btnTabelaAuxiliarNovoFiltro As System.Web.UI.WebControls.ImageButton
+    Protected WithEvents btnTabelaAuxiliarAlterarFiltro As System.Web.UI.WebControls.ImageButton
+    Protected WithEvents RotuloOrdenacao As System.Web.UI.WebControls.Label
+    Protected WithEvents cboCampo1Ordenacao As System.Web.UI.WebControls.DropDownList
+    Protected WithEvents grdDadosTabelasAuxiliares As System.Web.UI.WebControls.GridView
+    Protected WithEvents grdDadosOpcoesFiltros As System.Web.UI.WebControls.GridView
+    Protected WithEvents grdDadosOpcoesFiltrosCampos As System.Web.UI.WebControls.GridView
+    Protected WithEvents RotuloTabelaAuxiliarCodigo As System.Web.UI.WebControls.Label
+
+    Private permissoesTabelasAuxiliares As New LordaVex.Classes.Permissoes
+    Private strCodigoVerba As String
+    Private strDescricaoVerba As String
+    Private iColunasEspeciais As Integer
+    Private PermissoesPorCC As Boolean
+    Private StrCampoCentroCusto As String
+    Private strSql As String
+    Private strSqlCom As String
+    Private iFiltro As Integer
+    Private strSqlFiltro As String
+    Private strSqlExportacao As String
+    Private strSqlExportacaoHeader As String
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         login.getLogin("")
@@ -252,9 +298,9 @@ Partial Public Class Refeicoes
                               ByVal blnEfectuarRefeicoes As Boolean)
 
         pnlEditRefeicao.Visible = True
+        txtData.Text = Format(Now, "dd-MM-yyyy")
 
         If blnMarcacaoRefeicoes Then
-            txtData.Text = Format(Now, "dd-MM-yyyy")
             RotuloRefeicoes.Text = "Marcação de Refeições"
             RotuloRefeicao.Text = "Refeição:"
             RotuloProximaRefeicao.Visible = False
@@ -269,6 +315,7 @@ Partial Public Class Refeicoes
             cboProximaRefeicao.Visible = True
             RotuloDataProximaRefeicao.Visible = True
             txtDataProximaRefeicao.Visible = True
+            txtDataProximaRefeicao.Text = Format(dataProximaRefeicao(), "dd-MM-yyyy")
             lblMarcacoes.Text = ""
         End If
 
@@ -346,6 +393,73 @@ Partial Public Class Refeicoes
         pnlTabelasAuxiliares.Visible = False
         OcultarActivarBotoes(False)
         OpcoesFiltrosCamposEdicao(True, False, 0)
+    End Sub
+
+    Private Sub CarregaCombosFiltros(ByVal intCodigoFiltro As Integer)
+        cboGrelha.DataValueField = "Filtro"
+        cboGrelha.DataTextField = "Descricao"
+        cboGrelha.DataSource = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecReader("SELECT 0 As Filtro, '' As Descricao UNION SELECT Filtro, Descricao FROM OpcoesFiltros WHERE OpcaoMenu=? ORDER BY Filtro", 217)
+        cboGrelha.DataBind()
+        cboGrelha.SelectedValue = CStr(intCodigoFiltro)
+    End Sub
+
+    Private Sub CarregaGrelhaOpcoesFiltros()
+        grdDadosOpcoesFiltros.DataSource = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecReader("SELECT Filtro, Descricao FROM OpcoesFiltros WHERE OpcaoMenu=? ORDER BY Filtro", 217)
+        grdDadosOpcoesFiltros.DataBind()
+    End Sub
+
+    Private Sub CarregaGrelhaTabelasAuxiliares()
+        Dim blnRefeicoes As Boolean = cboTabela.SelectedValue = "Refeicoes"
+
+        For i As Integer = 0 To grdDadosTabelasAuxiliares.Columns.Count - 1
+            grdDadosTabelasAuxiliares.Columns(i).Visible = (i < 4) = blnRefeicoes
+        Next
+        If blnRefeicoes Then
+            grdDadosTabelasAuxiliares.DataSource = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecReader("SELECT Refeicao, Abreviatura, Descricao, TipoRefeicao, 0 As Activo, Null As HoraInicio, Null As HoraFim FROM Refeicoes ORDER BY Refeicao")
+        Else
+            grdDadosTabelasAuxiliares.DataSource = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecReader("SELECT Null As Refeicao, Null As Abreviatura, Descricao, TipoRefeicao, Activo, HoraInicio, HoraFim FROM FixaTipoRefeicao ORDER BY TipoRefeicao")
+        End If
+        grdDadosTabelasAuxiliares.DataBind()
+    End Sub
+
+    Private Sub CarregaCombosTabelasAuxiliares()
+        cboTabela.Items.Clear()
+        cboTabela.Items.Add(New ListItem("Refeições", "Refeicoes"))
+        cboTabela.Items.Add(New ListItem("Tipos de Refeição", "FixaTipoRefeicao"))
+        cboTabela.Items.Add(New ListItem("Filtros", "OpcoesFiltros"))
+    End Sub
+
+    Private Sub OcultarActivarBotoes(ByVal blnOcultar As Boolean)
+        pnlBotoes.Visible = Not blnOcultar
+        pnlOpcoesRodape.Visible = Not blnOcultar
+    End Sub
+
+    Private Sub OpcoesFiltrosCamposEdicao(ByVal blnFiltros As Boolean, ByVal blnCampos As Boolean, ByVal intFiltro As Integer)
+        pnlFiltros.Visible = blnFiltros
+        grdDadosOpcoesFiltrosCampos.Visible = blnCampos
+        If blnCampos Then
+            grdDadosOpcoesFiltrosCampos.DataSource = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecReader("SELECT Ordem, Campo, Operador, TipoCampo, Valor FROM OpcoesFiltrosCampos WHERE Filtro=? ORDER BY Ordem", intFiltro)
+            grdDadosOpcoesFiltrosCampos.DataBind()
+        End If
+    End Sub
+
+    Protected Sub cboTabela_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTabela.SelectedIndexChanged
+        CarregaEdicaoTabelasAuxiliares(True)
+    End Sub
+
+    Protected Sub btnGravarOpoes_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btnGravarOpoes.Click
+        Dim intFiltro As Integer = CInt(Val(txtFiltro.Text))
+        Dim intLinhasPagina As Integer = CInt(Val(txtLinhasPagina.Text))
+
+        If intLinhasPagina > 0 Then
+            If LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecNonQuery("UPDATE OpcoesFiltrosLinhasValores SET LinhasPagina=? WHERE Filtro=? And NumeroEmpregado=?", intLinhasPagina, intFiltro, login.NumeroEmpregado) = 0 Then
+                LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecNonQuery("INSERT INTO OpcoesFiltrosLinhasValores (Filtro, NumeroEmpregado, LinhasPagina) VALUES (?, ?, ?)", intFiltro, login.NumeroEmpregado, intLinhasPagina)
+            End If
+            grdDados.PageSize = intLinhasPagina
+        End If
+        grdDados.PagerSettings.Position = [Enum].Parse(GetType(PagerPosition), cboPaginacaoPosicao.SelectedValue)
+        grdDados.PagerSettings.Mode = [Enum].Parse(GetType(PagerButtons), cboPaginacaoTipo.SelectedValue)
+        CarregaGrelha(0, 0, False)
     End Sub
 
 End Class
