@@ -53,6 +53,7 @@ error_log $RUN/nginx-$port.log;
 events {}
 http {
   access_log off;
+  charset utf-8;
   server {
     listen 127.0.0.1:$port;
     root $site;

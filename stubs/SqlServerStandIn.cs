@@ -35,7 +35,8 @@ namespace Stubs
         /// <summary>
         /// The T-SQL forms PostgreSQL reads differently: DatePart(HOUR ,x) gets its part quoted,
         /// SELECT Top N becomes LIMIT N (a union branch wrapped in parentheses), and UPDATE T SET T.col=
-        /// loses the table name before the column.
+        /// loses the table name before the column. A UNION comes back sorted with NULL first, as SQL
+        /// Server returns it (the pages' lists put their blank row first that way).
         /// </summary>
         public static string Rewrite(string sql)
         {
@@ -49,6 +50,14 @@ namespace Stubs
                 if (!sql.Substring(0, m.Index).TrimEnd().EndsWith("("))
                     body = "(" + body + ")";
                 sql = sql.Substring(0, m.Index) + body + " " + sql.Substring(end).TrimStart();
+            }
+            MatchCollection unions = Regex.Matches(sql, @"\bUNION\b", RegexOptions.IgnoreCase);
+            if (unions.Count > 0)
+            {
+                if (!Regex.IsMatch(sql.Substring(unions[unions.Count - 1].Index), @"\bORDER\s+BY\b", RegexOptions.IgnoreCase))
+                    sql += " ORDER BY 1 NULLS FIRST";
+                else
+                    sql = Regex.Replace(sql, @"(\bORDER\s+BY\s+[\w.]+)\s*$", "$1 NULLS FIRST", RegexOptions.IgnoreCase);
             }
             return sql;
         }
