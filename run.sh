@@ -89,7 +89,7 @@ case "${1:-}" in
     rm -rf site-test && cp -r site site-test
     serve "$ROOT/site-test" 8081 lordavex_test
     trap 'stop 8081' EXIT
-    SITE_URL=http://127.0.0.1:8081/ dotnet test LordaVex.slnx --no-build -nologo
+    SITE_URL=http://127.0.0.1:8081/ dotnet test LordaVex.slnx --no-build -nologo -m:1
     ;;
   start)
     install
