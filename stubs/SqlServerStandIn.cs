@@ -62,6 +62,8 @@ namespace Stubs
             return sql;
         }
 
+        private static readonly Regex UnionAt = new Regex(@"\GUNION\b", RegexOptions.IgnoreCase);
+
         // Where the SELECT that starts before i ends: at the parenthesis that closes around it, at a
         // UNION beside it, or at the end of the text. Quoted text is skipped.
         private static int EndOfSelect(string sql, int i)
@@ -76,7 +78,7 @@ namespace Stubs
                     depth++;
                 else if (c == ')' && depth-- == 0)
                     return i;
-                else if (depth == 0 && Regex.IsMatch(sql.Substring(i), @"^\bUNION\b", RegexOptions.IgnoreCase) && (i == 0 || !char.IsLetterOrDigit(sql[i - 1])))
+                else if (depth == 0 && UnionAt.IsMatch(sql, i) && (i == 0 || !char.IsLetterOrDigit(sql[i - 1])))
                     return i;
             }
             return sql.Length;
