@@ -97,8 +97,8 @@ namespace LordaVex
         }
 
         /// <summary>
-        /// The next working day after dtData, or the one before it when blnAnterior; Saturday and
-        /// Sunday are skipped.
+        /// The next working day after dtData, or the one before it when blnAnterior, without the time
+        /// of day; Saturday and Sunday are skipped.
         /// </summary>
         public static DateTime ProximoDiaUtil(DateTime dtData, bool blnAnterior)
         {
@@ -106,7 +106,7 @@ namespace LordaVex
             {
                 dtData = dtData.AddDays(blnAnterior ? -1 : 1);
             } while (dtData.DayOfWeek == DayOfWeek.Saturday || dtData.DayOfWeek == DayOfWeek.Sunday);
-            return dtData;
+            return dtData.Date;
         }
     }
 }

@@ -165,7 +165,7 @@ Fim:
 
             If cboProximaRefeicao.SelectedValue <> "" Then
                 strSQL = "NumeroEmpregado, TipoRefeicao, Data, DataHora, Refeicao, Efectuada"
-                strStringFinal = CLng(cboUtenteRefeicao.SelectedValue) & ", " & CLng(cboTipoRefeicao.SelectedValue) & ", '" & Format(Now, "yyyy-MM-dd") & "', '" & _
+                strStringFinal = CLng(cboUtenteRefeicao.SelectedValue) & ", " & CLng(cboTipoRefeicao.SelectedValue) & ", '" & Format(CDate(txtDataProximaRefeicao.Text), "yyyy-MM-dd") & "', '" & _
                     Format(Now, "yyyy-MM-dd HH:mm:ss") & "', " & CLng(cboProximaRefeicao.SelectedValue) & ", 0"
 
                 strString = "Insert Into RefeicoesUtente(" & strSQL & ") Values(" & strStringFinal & ")"

@@ -106,7 +106,7 @@ Public Class RefeicoesTests
         Assert.Equal(LordaVex.FuncoesWeb.ProximoDiaUtil(Today, False).ToString("dd-MM-yyyy"), p.Campos()("txtDataProximaRefeicao"))
         p.Clicar("btnConfirmarRefeicao", "cboUtenteRefeicao=9051", "cboRefeicao=9051", "cboProximaRefeicao=9052")
         Assert.Equal(1L, Contar("RefeicoesUtente WHERE NumeroEmpregado=9051 AND Refeicao=9051 AND TipoRefeicao=2 AND Efectuada<>0"))
-        Assert.Equal(1L, Contar("RefeicoesUtente WHERE NumeroEmpregado=9051 AND Refeicao=9052 AND Efectuada=0"))
+        Assert.Equal(1L, Contar("RefeicoesUtente WHERE NumeroEmpregado=9051 AND Refeicao=9052 AND Efectuada=0 AND Data=? AND Data=(SELECT DataProximaRefeicao FROM sisConfiguracaoGeral WHERE Codigo=1)", LordaVex.FuncoesWeb.ProximoDiaUtil(Today, False)))
     End Sub
 
     <Fact>
