@@ -11,34 +11,34 @@ namespace LordaVex
     public static partial class FuncoesWeb
     {
         /// <summary>
-        /// The appSettings value of chave in web.config.
+        /// The appSettings value of strChave in web.config.
         /// </summary>
-        public static string LerWebConfig(string chave)
+        public static string LerWebConfig(string strChave)
         {
-            return ConfigurationManager.AppSettings[chave];
+            return ConfigurationManager.AppSettings[strChave];
         }
 
         /// <summary>
-        /// The field campo of the first row of tabela that meets criterio, or padrao when no row
-        /// does or the field is null.
+        /// The field strCampo of the first row of strTabela that meets strCriterio, or objPadrao when
+        /// no row does or the field is null.
         /// </summary>
-        public static object LerCampoTabela(string tabela, string campo, string criterio, object padrao)
+        public static object LerCampoTabela(string strTabela, string strCampo, string strCriterio, object objPadrao)
         {
-            object valor = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecScalar("SELECT " + campo + " FROM " + tabela + " WHERE " + criterio);
-            if (valor == null || Information.IsDBNull(valor))
-                return padrao;
-            return valor;
+            object objValor = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecScalar("SELECT " + strCampo + " FROM " + strTabela + " WHERE " + strCriterio);
+            if (objValor == null || Information.IsDBNull(objValor))
+                return objPadrao;
+            return objValor;
         }
 
         /// <summary>
-        /// Sets the field campo of the rows of tabela that meet criterio. A string valor is a ready
-        /// SQL literal; any other value is passed as a parameter.
+        /// Sets the field strCampo of the rows of strTabela that meet strCriterio. A string objValor is
+        /// a ready SQL literal; any other value is passed as a parameter.
         /// </summary>
-        public static int AlteraCampoTabela(string tabela, string campo, object valor, string criterio)
+        public static int AlteraCampoTabela(string strTabela, string strCampo, object objValor, string strCriterio)
         {
-            if (valor is string)
-                return LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecNonQuery("UPDATE " + tabela + " SET " + campo + "=" + valor + " WHERE " + criterio);
-            return LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecNonQuery("UPDATE " + tabela + " SET " + campo + "=? WHERE " + criterio, valor);
+            if (objValor is string)
+                return LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecNonQuery("UPDATE " + strTabela + " SET " + strCampo + "=" + objValor + " WHERE " + strCriterio);
+            return LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecNonQuery("UPDATE " + strTabela + " SET " + strCampo + "=? WHERE " + strCriterio, objValor);
         }
 
         /// <summary>

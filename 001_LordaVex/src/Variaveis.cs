@@ -8,9 +8,9 @@ namespace LordaVex
     /// </summary>
     public static class Variaveis
     {
-        private static object Ler(string chave)
+        private static object Ler(string strChave)
         {
-            return HttpContext.Current.Session[chave];
+            return HttpContext.Current.Session[strChave];
         }
 
         public static int LerintFiltro()

@@ -9,6 +9,7 @@ using System.Web.UI.HtmlControls;
 using System.Security.Cryptography;
 using System.Data.SqlClient;
 using System.Drawing;
+using Microsoft.VisualBasic;
 using LordaVex.DAL.OLEDB;
 
 public partial class relatorios_rptPontoEmpPagina : System.Web.UI.Page
@@ -693,7 +694,7 @@ public partial class relatorios_rptPontoEmpPagina : System.Web.UI.Page
         dtDataFim = LordaVex.Variaveis.LerDataFim();
 
         if (DateTime.Compare(dtDataFim, DateTime.MinValue) == 0)
-        { dtDataFim = DateTime.Now; }
+        { dtDataFim = DateAndTime.Now; }
 
         Imprimir();
 
@@ -763,7 +764,7 @@ public partial class relatorios_rptPontoEmpPagina : System.Web.UI.Page
         if (intFiltro != 0)
         {
             strFiltro = LordaVex.FuncoesWeb.CriaFiltro(intFiltro, new string[7], "", "");
-            if (LordaVex.FuncoesWeb.LerWebConfig("ConnStr").Contains("sqloledb"))
+            if (Strings.InStr(LordaVex.FuncoesWeb.LerWebConfig("ConnStr"), "sqloledb", CompareMethod.Binary) != 0)
                 strFiltro = LordaVex.FuncoesWeb.StrTran(strFiltro, "#", "'", 0, 0);
         }
         DataTable rsEmpregados = LigacaoFastOLEDB.FastExecReader("SELECT NumeroEmpregado, Nome FROM Pessoal" + (strFiltro == "" ? "" : " WHERE " + strFiltro) + " ORDER BY NumeroEmpregado");
@@ -788,7 +789,7 @@ public partial class relatorios_rptPontoEmpPagina : System.Web.UI.Page
                 lbl_Titulos[i].Text = strTitulo;
                 imgCabecalhos[i].ImageUrl = "~/imagens/vazio.gif";
                 lblEmpresas[i].Text = strNomeEmpresa;
-                lblCronosBlocos[i].Text = DateTime.Now.ToString("dd-MM-yyyy HH:mm");
+                lblCronosBlocos[i].Text = DateAndTime.Now.ToString("dd-MM-yyyy HH:mm");
             }
         }
     }

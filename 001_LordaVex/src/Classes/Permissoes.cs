@@ -22,20 +22,25 @@ namespace LordaVex.Classes
         /// </summary>
         public bool VerificaPermissao(int intOpcao, string strAccao)
         {
-            DataTable rs = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecReader(
+            DataTable rsPermissoes = LordaVex.DAL.OLEDB.LigacaoFastOLEDB.FastExecReader(
                 "SELECT Executar, Ler, Alterar, Pessoal, NotPessoal FROM sisPermissoes WHERE NumeroEmpregado=? AND OpcaoMenu=?",
                 Login.NumeroEmpregado, intOpcao);
-            DataRow linha = rs.Rows.Count > 0 ? rs.Rows[0] : null;
-            Func<string, bool> direito = campo => linha != null && Convert.ToInt32(linha[campo]) != 0;
+            DataRow rsLinha = rsPermissoes.Rows.Count > 0 ? rsPermissoes.Rows[0] : null;
 
             if (strAccao == "")
             {
-                Executar = direito("Executar");
-                Alterar = direito("Alterar");
-                Pessoal = direito("Pessoal");
-                NotPessoal = direito("NotPessoal");
+                Executar = Direito(rsLinha, "Executar");
+                Alterar = Direito(rsLinha, "Alterar");
+                Pessoal = Direito(rsLinha, "Pessoal");
+                NotPessoal = Direito(rsLinha, "NotPessoal");
             }
-            return direito(strAccao == "" ? "Executar" : strAccao);
+            return Direito(rsLinha, strAccao == "" ? "Executar" : strAccao);
+        }
+
+        /// <summary>Whether the field strCampo of rsLinha grants the right; no row grants none.</summary>
+        private static bool Direito(DataRow rsLinha, string strCampo)
+        {
+            return rsLinha != null && Convert.ToInt32(rsLinha[strCampo]) != 0;
         }
     }
 }

@@ -17,54 +17,54 @@ namespace LordaVex.DAL.OLEDB
 
         internal static DbConnection NovaLigacao()
         {
-            DbConnection conn = Fabrica.CreateConnection();
-            conn.ConnectionString = LordaVex.FuncoesWeb.LerWebConfig("ConnStr");
-            return conn;
+            DbConnection objLigacao = Fabrica.CreateConnection();
+            objLigacao.ConnectionString = LordaVex.FuncoesWeb.LerWebConfig("ConnStr");
+            return objLigacao;
         }
 
-        private static DbCommand NovoComando(DbConnection conn, string strSQL, object[] valores)
+        private static DbCommand NovoComando(DbConnection objLigacao, string strSQL, object[] objValores)
         {
-            DbCommand cmd = conn.CreateCommand();
-            cmd.CommandText = strSQL;
-            foreach (object valor in valores)
+            DbCommand objComando = objLigacao.CreateCommand();
+            objComando.CommandText = strSQL;
+            foreach (object objValor in objValores)
             {
-                DbParameter par = cmd.CreateParameter();
-                par.Value = valor ?? DBNull.Value;
-                cmd.Parameters.Add(par);
+                DbParameter objParametro = objComando.CreateParameter();
+                objParametro.Value = objValor ?? DBNull.Value;
+                objComando.Parameters.Add(objParametro);
             }
-            return cmd;
+            return objComando;
         }
 
-        /// <summary>The rows that strSQL selects; valores fill its ? parameters in order.</summary>
-        public static DataTable FastExecReader(string strSQL, params object[] valores)
+        /// <summary>The rows that strSQL selects; objValores fill its ? parameters in order.</summary>
+        public static DataTable FastExecReader(string strSQL, params object[] objValores)
         {
-            DataTable dt = new DataTable();
-            using (DbConnection conn = NovaLigacao())
+            DataTable rsDados = new DataTable();
+            using (DbConnection objLigacao = NovaLigacao())
             {
-                conn.Open();
-                using (DbDataReader dr = NovoComando(conn, strSQL, valores).ExecuteReader())
-                    dt.Load(dr);
+                objLigacao.Open();
+                using (DbDataReader objLeitor = NovoComando(objLigacao, strSQL, objValores).ExecuteReader())
+                    rsDados.Load(objLeitor);
             }
-            return dt;
+            return rsDados;
         }
 
         /// <summary>The first field of the first row that strSQL selects, or null when there is none.</summary>
-        public static object FastExecScalar(string strSQL, params object[] valores)
+        public static object FastExecScalar(string strSQL, params object[] objValores)
         {
-            using (DbConnection conn = NovaLigacao())
+            using (DbConnection objLigacao = NovaLigacao())
             {
-                conn.Open();
-                return NovoComando(conn, strSQL, valores).ExecuteScalar();
+                objLigacao.Open();
+                return NovoComando(objLigacao, strSQL, objValores).ExecuteScalar();
             }
         }
 
         /// <summary>Runs strSQL and returns the rows it affected.</summary>
-        public static int FastExecNonQuery(string strSQL, params object[] valores)
+        public static int FastExecNonQuery(string strSQL, params object[] objValores)
         {
-            using (DbConnection conn = NovaLigacao())
+            using (DbConnection objLigacao = NovaLigacao())
             {
-                conn.Open();
-                return NovoComando(conn, strSQL, valores).ExecuteNonQuery();
+                objLigacao.Open();
+                return NovoComando(objLigacao, strSQL, objValores).ExecuteNonQuery();
             }
         }
     }
