@@ -393,6 +393,7 @@ Fim:
 
         Dim strSQL As String
         Dim lngRecordsAffected As Long
+        If hora = 0 Then Return hora
         strSQL = "UPDATE FixaTipoRefeicao SET Activo = 1 Where FixaTipoRefeicao.Activo <> 0"
         lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strSQL)
 

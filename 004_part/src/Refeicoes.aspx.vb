@@ -141,7 +141,7 @@ Partial Public Class Refeicoes
 
             StrCampoCentroCusto = " Pessoal.CentroCusto + Case When Not Pessoal.CentroCusto Is Null Then '-' + (Select Descricao From CentroCusto Where CentroCusto= Pessoal.CentroCusto ) End As CentroCusto,"
 
-            strSql = "SELECT RefeicoesUtente.NumeroEmpregado As Utente, Pessoal.Nome," & StrCampoCentroCusto & " dbo.DiaSemana(datePart(dw,RefeicoesUtente.DataHora)) As DiaRegisto, RefeicoesUtente.DataHora, dbo.DiaSemana(datePart(dw,RefeicoesUtente.Data)) As DiaRefeicao, RefeicoesUtente.Data, Refeicoes.Descricao As DescRefeicao, Case When RefeicoesUtente.Efectuada<>0 Then 'Efectuada' Else Case When RefeicoesUtente.Anulada<>0 Then 'Efectuada' Else 'Marcada' End End As Situacao, FixaTipoRefeicao.Descricao As DescTipoRefeicao, RefeicoesUtente.TipoRefeicao, FixaTipoRefeicao.Descricao As DescTipoRefeicao" & _
+            strSql = "SELECT RefeicoesUtente.NumeroEmpregado As Utente, Pessoal.Nome," & StrCampoCentroCusto & " dbo.DiaSemana(datePart(dw,RefeicoesUtente.DataHora)) As DiaRegisto, RefeicoesUtente.DataHora, dbo.DiaSemana(datePart(dw,RefeicoesUtente.Data)) As DiaRefeicao, RefeicoesUtente.Data, Refeicoes.Descricao As DescRefeicao, Case When RefeicoesUtente.Efectuada<>0 Then 'Efectuada' Else Case When RefeicoesUtente.Anulada<>0 Then 'Anulada' Else 'Marcada' End End As Situacao, FixaTipoRefeicao.Descricao As DescTipoRefeicao, RefeicoesUtente.TipoRefeicao, FixaTipoRefeicao.Descricao As DescTipoRefeicao" & _
                     " FROM Refeicoes INNER JOIN (Pessoal INNER JOIN (FixaTipoRefeicao INNER JOIN (Cursos RIGHT JOIN (CursosAccoes RIGHT JOIN (RefeicoesUtente LEFT JOIN PessoalMelletia ON RefeicoesUtente.NumeroEmpregado = PessoalMelletia.NumeroEmpregado) ON (CursosAccoes.Accao = PessoalMelletia.Accao) AND (CursosAccoes.Curso = PessoalMelletia.Curso)) ON Cursos.Curso = CursosAccoes.Curso) ON FixaTipoRefeicao.TipoRefeicao = RefeicoesUtente.TipoRefeicao) ON Pessoal.NumeroEmpregado = RefeicoesUtente.NumeroEmpregado) ON Refeicoes.Refeicao = RefeicoesUtente.Refeicao"
 
 
@@ -376,7 +376,7 @@ Partial Public Class Refeicoes
 
     Protected Sub grdDados_PageIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewPageEventArgs) Handles grdDados.PageIndexChanging
         grdDados.PageIndex = e.NewPageIndex
-        CarregaGrelha(0, 0, False)
+        CarregaGrelha(CLng(Val(Request("EmpregadoEdicao"))), CInt(Request("AnoEdicao")), False)
     End Sub
 
     Protected Sub btnTabelasAuxiliares_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -459,7 +459,7 @@ Partial Public Class Refeicoes
         End If
         grdDados.PagerSettings.Position = [Enum].Parse(GetType(PagerPosition), cboPaginacaoPosicao.SelectedValue)
         grdDados.PagerSettings.Mode = [Enum].Parse(GetType(PagerButtons), cboPaginacaoTipo.SelectedValue)
-        CarregaGrelha(0, 0, False)
+        CarregaGrelha(CLng(Val(Request("EmpregadoEdicao"))), CInt(Request("AnoEdicao")), False)
     End Sub
 
 End Class

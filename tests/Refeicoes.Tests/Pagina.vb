@@ -19,10 +19,10 @@ Public Class Pagina
         Return LigacaoFastOLEDB.FastExecScalar(strSQL, valores)
     End Function
 
-    ''' <summary>Signs in through the stand-in as employee numero, which goes on to the page.</summary>
-    Public Sub New(ByVal numero As Long)
+    ''' <summary>Signs in through the stand-in as employee numero, which goes on to the page (with the query string consulta).</summary>
+    Public Sub New(ByVal numero As Long, Optional ByVal consulta As String = "")
         cliente = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()}) With {.BaseAddress = New Uri(Url)}
-        Ler(cliente.PostAsync("login.ashx?ReturnUrl=%2fRefeicoes.aspx", New FormUrlEncodedContent(New Dictionary(Of String, String) From {{"NumeroEmpregado", CStr(numero)}})).Result)
+        Ler(cliente.PostAsync("login.ashx?ReturnUrl=" & Uri.EscapeDataString("/Refeicoes.aspx" & consulta), New FormUrlEncodedContent(New Dictionary(Of String, String) From {{"NumeroEmpregado", CStr(numero)}})).Result)
     End Sub
 
     Private Sub Ler(ByVal resposta As HttpResponseMessage)
@@ -57,7 +57,7 @@ Public Class Pagina
         Return f
     End Function
 
-    ''' <summary>Posts the form back, alteracoes set ("name=value"; "name=" leaves it out).</summary>
+    ''' <summary>Posts the form back to its action, alteracoes set ("name=value"; "name=" leaves it out).</summary>
     Private Sub Enviar(ByVal extra As Dictionary(Of String, String), ByVal alteracoes() As String)
         Dim f = Campos()
         For Each alteracao In alteracoes
@@ -67,7 +67,7 @@ Public Class Pagina
         For Each par In extra
             f(par.Key) = par.Value
         Next
-        Ler(cliente.PostAsync("Refeicoes.aspx", New FormUrlEncodedContent(f)).Result)
+        Ler(cliente.PostAsync(WebUtility.HtmlDecode(Regex.Match(Html, "<form[^>]*action=""([^""]*)""").Groups(1).Value), New FormUrlEncodedContent(f)).Result)
     End Sub
 
     ''' <summary>Clicks the ImageButton nome.</summary>

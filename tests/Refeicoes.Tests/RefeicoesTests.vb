@@ -70,6 +70,16 @@ Public Class RefeicoesTests
         p.Evento("grdDados", "__EVENTARGUMENT=Page$2")
         Assert.Contains("Refeicao 9021", p.Html)
         Assert.DoesNotContain("Refeicao 9022", p.Html)
+
+        ' Opened for one employee, the next page keeps to him.
+        Empregado(9024, "Paginas Gestor", Nothing)
+        Empregado(9025, "Paginas Outro", Nothing)
+        Refeicao(9025, 9025, Nothing, Today)
+        Sql("INSERT INTO OpcoesFiltrosLinhasValores VALUES (0, 9024, 2)")
+        p = New Pagina(9024, "?EmpregadoEdicao=9021")
+        p.Evento("grdDados", "__EVENTARGUMENT=Page$2")
+        Assert.Contains("Refeicao 9021", p.Html)
+        Assert.DoesNotContain("Paginas Outro", p.Html)
     End Sub
 
     <Fact>
@@ -143,6 +153,7 @@ Public Class RefeicoesTests
         Dim anular = p.NaLinha(">9081<", "chkRefeicoesAnular")
         p.Evento(anular, anular & "=on")
         Assert.Equal(1L, Contar("RefeicoesUtente WHERE NumeroEmpregado=9081 AND Anulada<>0"))
+        Assert.Contains(">Anulada<", New Pagina(9081).Html)
     End Sub
 
     <Fact>
