@@ -271,8 +271,8 @@ Partial Public Class Refeicoes
                 dtFimRefeicoes = dtAux
 
                 Dim strSqlProximaRefeicao As String = "(SELECT Top 1 Refeicoes.Descricao"
-                strSqlProximaRefeicao &= " FROM Refeicoes INNER JOIN RefeicoesUtente ON Refeicoes.Refeicao = RefeicoesUtente.Refeicao"
-                strSqlProximaRefeicao &= " WHERE RefeicoesUtente.Data=(select sisConfiguracaoGeral.DataProximaRefeicao From SisConfiguracaoGeral)) As ProximaRefeicao"
+                strSqlProximaRefeicao &= " FROM Refeicoes INNER JOIN RefeicoesUtente As R ON Refeicoes.Refeicao = R.Refeicao"
+                strSqlProximaRefeicao &= " WHERE R.NumeroEmpregado=RefeicoesUtente.NumeroEmpregado AND R.Data=(select sisConfiguracaoGeral.DataProximaRefeicao From SisConfiguracaoGeral)) As ProximaRefeicao"
 
                 strSql = "SELECT RefeicoesUtente.NumeroEmpregado, Pessoal.Nome, RefeicoesUtente.TipoRefeicao, RefeicoesUtente.Refeicao, " _
                         & strSqlProximaRefeicao & ", Refeicoes.Descricao As DescRefeicao, RefeicoesUtente.Data, RefeicoesUtente.DataHora, RefeicoesUtente.Anulada" _

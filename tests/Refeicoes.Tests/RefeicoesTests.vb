@@ -109,6 +109,8 @@ Public Class RefeicoesTests
         Empregado(9051, "Efectuar", Nothing)
         Refeicao(0, 9051, Nothing, Today)
         Refeicao(0, 9052, Nothing, Today)
+        Empregado(9053, "Efectuar Outro", Nothing)
+        Refeicao(9053, 9053, 2, Today)
         AlmocoActual()
 
         Dim p As New Pagina(9051)
@@ -117,6 +119,9 @@ Public Class RefeicoesTests
         p.Clicar("btnConfirmarRefeicao", "cboUtenteRefeicao=9051", "cboRefeicao=9051", "cboProximaRefeicao=9052")
         Assert.Equal(1L, Contar("RefeicoesUtente WHERE NumeroEmpregado=9051 AND Refeicao=9051 AND TipoRefeicao=2 AND Efectuada<>0"))
         Assert.Equal(1L, Contar("RefeicoesUtente WHERE NumeroEmpregado=9051 AND Refeicao=9052 AND Efectuada=0 AND Data=? AND Data=(SELECT DataProximaRefeicao FROM sisConfiguracaoGeral WHERE Codigo=1)", LordaVex.FuncoesWeb.ProximoDiaUtil(Today, False)))
+        ' The next meal shows in its employee's row alone.
+        Assert.Contains(">9053<", p.Html)
+        Assert.DoesNotContain("Refeicao 9052", p.Html)
     End Sub
 
     <Fact>
