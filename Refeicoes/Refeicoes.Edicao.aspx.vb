@@ -100,7 +100,7 @@ Fim:
 Fim:
     End Sub
 
-    Private Sub CarregaComboUtente(ByVal txtIndex As String, ByVal lngNumeroEmpregado As Long)
+    Private Sub CarregaComboUtente(ByVal strIndex As String, ByVal lngNumeroEmpregado As Long)
         Dim strSQL As String
         Dim blnFiltrarTodosPrecarios As Boolean
 
@@ -117,7 +117,7 @@ Fim:
             "str(NumeroEmpregado) + ' - ' + Nome As DescNome FROM Pessoal Where " & strSQL & ") As P"
         cboUtenteRefeicao.DataValueField = "Numeroempregado"
         cboUtenteRefeicao.DataTextField = "DescNome"
-        cboUtenteRefeicao.DataSource = LigacaoFastOLEDB.FastExecReader(strSQL & " Order By " & txtIndex)
+        cboUtenteRefeicao.DataSource = LigacaoFastOLEDB.FastExecReader(strSQL & " Order By " & strIndex)
         cboUtenteRefeicao.DataBind()
         If permissoes.Pessoal Then
             cboUtenteRefeicao.SelectedValue = login.NumeroEmpregado
@@ -136,9 +136,9 @@ Fim:
     End Sub
 
     Protected Sub btnConfirmarRefeicao_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strSQL As String = ""
-        Dim strStringFinal As String = ""
-        Dim strString As String
+        Dim strCampos As String = ""
+        Dim strValores As String = ""
+        Dim strSQL As String
         Dim dat As Date
         Dim lngRecordsAffected As Long
 
@@ -147,8 +147,8 @@ Fim:
         If cboUtenteRefeicao.SelectedValue <> "" And (cboRefeicao.SelectedValue <> "" Or cboProximaRefeicao.SelectedValue <> "") Then
             dat = CDate(txtData.Text)
 
-            strSQL = "NumeroEmpregado, TipoRefeicao, Data, DataHora"
-            strStringFinal = strStringFinal & CLng(cboUtenteRefeicao.SelectedValue) & ", " & CLng(cboTipoRefeicao.SelectedValue) & ", '" & Format(dat, "yyyy-MM-dd") & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "'"
+            strCampos = "NumeroEmpregado, TipoRefeicao, Data, DataHora"
+            strValores = strValores & CLng(cboUtenteRefeicao.SelectedValue) & ", " & CLng(cboTipoRefeicao.SelectedValue) & ", '" & Format(dat, "yyyy-MM-dd") & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "'"
 
             If cboRefeicao.SelectedValue <> "" Then
                 If lblMarcacoes.Text = "1" Then
@@ -156,20 +156,20 @@ Fim:
                 Else
                     EstadoMarcacoesRefeicao = -1
                 End If
-                strSQL = strSQL & ", Refeicao, Efectuada"
-                strStringFinal = strStringFinal & ", " & CLng(cboRefeicao.SelectedValue) & ", " & EstadoMarcacoesRefeicao
+                strCampos = strCampos & ", Refeicao, Efectuada"
+                strValores = strValores & ", " & CLng(cboRefeicao.SelectedValue) & ", " & EstadoMarcacoesRefeicao
             End If
 
-            strString = "Insert Into RefeicoesUtente(" & strSQL & ") Values(" & strStringFinal & ")"
-            lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strString)
+            strSQL = "Insert Into RefeicoesUtente(" & strCampos & ") Values(" & strValores & ")"
+            lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strSQL)
 
             If cboProximaRefeicao.SelectedValue <> "" Then
-                strSQL = "NumeroEmpregado, TipoRefeicao, Data, DataHora, Refeicao, Efectuada"
-                strStringFinal = CLng(cboUtenteRefeicao.SelectedValue) & ", " & CLng(cboTipoRefeicao.SelectedValue) & ", '" & Format(CDate(txtDataProximaRefeicao.Text), "yyyy-MM-dd") & "', '" & _
+                strCampos = "NumeroEmpregado, TipoRefeicao, Data, DataHora, Refeicao, Efectuada"
+                strValores = CLng(cboUtenteRefeicao.SelectedValue) & ", " & CLng(cboTipoRefeicao.SelectedValue) & ", '" & Format(CDate(txtDataProximaRefeicao.Text), "yyyy-MM-dd") & "', '" & _
                     Format(Now, "yyyy-MM-dd HH:mm:ss") & "', " & CLng(cboProximaRefeicao.SelectedValue) & ", 0"
 
-                strString = "Insert Into RefeicoesUtente(" & strSQL & ") Values(" & strStringFinal & ")"
-                lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strString)
+                strSQL = "Insert Into RefeicoesUtente(" & strCampos & ") Values(" & strValores & ")"
+                lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strSQL)
             End If
 
             If lngRecordsAffected > 0 Then
@@ -181,18 +181,14 @@ Fim:
 
     Protected Sub dropTipoRefeicao_Load(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim rowBeingDataBound As GridViewRow
         Dim tblrefeicao As New System.Data.DataTable
         Dim strSQL As String
 
         Try
             lblMsg.Visible = False
-            'Get the GridView row that's being bound to the current item 
-            ' in the drop down list
             If CType(sender, DropDownList).Items.Count = 0 Then
 
                 Dim index As Integer
-                rowBeingDataBound = sender.parent.parent
 
                 strSQL = "SELECT FixaTipoRefeicao.TipoRefeicao, FixaTipoRefeicao.Descricao, " & _
 "FixaTipoRefeicao.Activo FROM FixaTipoRefeicao"
@@ -214,24 +210,24 @@ Fim:
 
     Protected Sub dropTipoRefeicao_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim rowBeingDataBound As GridViewRow
+        Dim linha As GridViewRow
         Dim igrIndice As Integer
         Dim strSQL As String
         Dim intTipoRefeicao As Integer
 
-        rowBeingDataBound = sender.parent.parent
-        igrIndice = CInt(rowBeingDataBound.Cells(1).Text)
+        linha = sender.parent.parent
+        igrIndice = CInt(linha.Cells(1).Text)
 
-        If CType(rowBeingDataBound.Cells(0).FindControl("dropTipoRefeicao"), DropDownList).SelectedValue <> "" Then
+        If CType(linha.Cells(0).FindControl("dropTipoRefeicao"), DropDownList).SelectedValue <> "" Then
 
-            intTipoRefeicao = CInt((CType(rowBeingDataBound.Cells(0).FindControl("dropTipoRefeicao"), DropDownList).SelectedValue))
+            intTipoRefeicao = CInt((CType(linha.Cells(0).FindControl("dropTipoRefeicao"), DropDownList).SelectedValue))
             strSQL = "UPDATE Refeicoes SET Refeicoes.TipoRefeicao=" & intTipoRefeicao & " WHERE Refeicoes.Refeicao = " & igrIndice
 
-            Dim lngRecordsAffected As Long = LigacaoFastOLEDB.FastExecNonQuery(strSQL)
+            LigacaoFastOLEDB.FastExecNonQuery(strSQL)
         Else
             strSQL = "UPDATE Refeicoes SET Refeicoes.TipoRefeicao=Null WHERE Refeicoes.Refeicao = " & igrIndice
 
-            Dim lngRecordsAffected As Long = LigacaoFastOLEDB.FastExecNonQuery(strSQL)
+            LigacaoFastOLEDB.FastExecNonQuery(strSQL)
         End If
 
 
@@ -239,16 +235,15 @@ Fim:
 
     Protected Sub chkTipoRefeicaoActivo_Clicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim blnActivo As Boolean
-        Dim rowBeingDataBound As GridViewRow
+        Dim linha As GridViewRow
         Dim igrIndice As Integer
-        Dim lngRecordsAffected As Long
 
-        rowBeingDataBound = sender.parent.parent
-        igrIndice = rowBeingDataBound.Cells(9).Text
+        linha = sender.parent.parent
+        igrIndice = linha.Cells(9).Text
 
         blnActivo = sender.FindControl("chkTipoRefeicaoActivo").Checked
 
-        lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery("UPDATE FixaTipoRefeicao SET FixaTipoRefeicao.Activo=" & IIf(blnActivo, -1, 0) & " WHERE FixaTipoRefeicao.TipoRefeicao =" & igrIndice)
+        LigacaoFastOLEDB.FastExecNonQuery("UPDATE FixaTipoRefeicao SET FixaTipoRefeicao.Activo=" & IIf(blnActivo, -1, 0) & " WHERE FixaTipoRefeicao.TipoRefeicao =" & igrIndice)
         CarregaGrelhaTabelasAuxiliares()
     End Sub
 
@@ -259,22 +254,21 @@ Fim:
     Protected Sub chkRefeicoesAnular_Clicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim strSQL As String
         Dim blnAnular As Boolean
-        Dim rowBeingDataBound As GridViewRow
+        Dim linha As GridViewRow
         Dim NumeroEmpregado As Long
         Dim strDataHora As String
         Dim strAspas As String = "'"
-        Dim lngRecordsAffected As Long
 
-        rowBeingDataBound = sender.parent.parent
-        NumeroEmpregado = CLng(rowBeingDataBound.Cells(1).Text)
-        strDataHora = FuncoesWeb.FormataStrData(rowBeingDataBound.Cells(8).Text, strAspas)
+        linha = sender.parent.parent
+        NumeroEmpregado = CLng(linha.Cells(1).Text)
+        strDataHora = FuncoesWeb.FormataStrData(linha.Cells(8).Text, strAspas)
 
         blnAnular = sender.FindControl("chkRefeicoesAnular").Checked
 
         strSQL = "UPDATE RefeicoesUtente SET RefeicoesUtente.Anulada=" & IIf(blnAnular, -1, 0) & _
             " WHERE RefeicoesUtente.NumeroEmpregado=" & NumeroEmpregado & " And RefeicoesUtente.DataHora=" & strDataHora
 
-        lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strSQL)
+        LigacaoFastOLEDB.FastExecNonQuery(strSQL)
         CarregaGrelhaOpcoesFiltros()
     End Sub
 
@@ -290,8 +284,8 @@ Fim:
                 Dim strAnular As String
                 strAnular = e.Row.Cells(9).Text
 
-                Dim chkAnularRefeicao As Boolean = IIf(strAnular = "True", True, False)
-                CType(e.Row.Cells(0).FindControl("chkRefeicoesAnular"), CheckBox).Checked = chkAnularRefeicao
+                Dim blnAnularRefeicao As Boolean = (strAnular = "True")
+                CType(e.Row.Cells(0).FindControl("chkRefeicoesAnular"), CheckBox).Checked = blnAnularRefeicao
 
             End If
 
@@ -372,37 +366,36 @@ Fim:
 
     Public Function lerTipoRefeicao() As Integer
         On Error Resume Next
-        Dim hora As Integer
+        Dim intTipoRefeicao As Integer
 
-        hora = FuncoesWeb.LerCampoTabela("FixaTipoRefeicao", "TipoRefeicao", "Activo = -1", "")
+        intTipoRefeicao = FuncoesWeb.LerCampoTabela("FixaTipoRefeicao", "TipoRefeicao", "Activo = -1", "")
 
-        If Hour(Now) >= 15 And hora <> 3 Then
-            hora = IIf(FuncoesWeb.LerCampoTabela("FixaTipoRefeicao", "Activo", "Descricao = 'Jantar'", "") <> 0, _
-                            3, hora)
+        If Hour(Now) >= 15 And intTipoRefeicao <> 3 Then
+            intTipoRefeicao = IIf(FuncoesWeb.LerCampoTabela("FixaTipoRefeicao", "Activo", "Descricao = 'Jantar'", "") <> 0, _
+                            3, intTipoRefeicao)
         End If
 
-        If Hour(Now) < 15 And hora <> 2 Then
-            hora = IIf(FuncoesWeb.LerCampoTabela("FixaTipoRefeicao", "Activo", "Descricao = 'Almoço'", "") <> 0, _
-                            2, hora)
+        If Hour(Now) < 15 And intTipoRefeicao <> 2 Then
+            intTipoRefeicao = IIf(FuncoesWeb.LerCampoTabela("FixaTipoRefeicao", "Activo", "Descricao = 'Almoço'", "") <> 0, _
+                            2, intTipoRefeicao)
         End If
 
-        If Hour(Now) < 10 And hora <> 1 Then
-            hora = IIf(FuncoesWeb.LerCampoTabela("FixaTipoRefeicao", "Activo", "Descricao = 'Pequeno Almoço'", "") <> 0, _
-               1, hora)
+        If Hour(Now) < 10 And intTipoRefeicao <> 1 Then
+            intTipoRefeicao = IIf(FuncoesWeb.LerCampoTabela("FixaTipoRefeicao", "Activo", "Descricao = 'Pequeno Almoço'", "") <> 0, _
+               1, intTipoRefeicao)
         End If
 
         Dim strSQL As String
-        Dim lngRecordsAffected As Long
-        If hora = 0 Then Return hora
+        If intTipoRefeicao = 0 Then Return intTipoRefeicao
         strSQL = "UPDATE FixaTipoRefeicao SET Activo = 1 Where FixaTipoRefeicao.Activo <> 0"
-        lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strSQL)
+        LigacaoFastOLEDB.FastExecNonQuery(strSQL)
 
         strSQL = "UPDATE FixaTipoRefeicao SET Activo = -1 " & _
-           "Where  FixaTipoRefeicao.TipoRefeicao=" & hora
+           "Where  FixaTipoRefeicao.TipoRefeicao=" & intTipoRefeicao
 
-        lngRecordsAffected = LigacaoFastOLEDB.FastExecNonQuery(strSQL)
+        LigacaoFastOLEDB.FastExecNonQuery(strSQL)
 
-        Return hora
+        Return intTipoRefeicao
 
     End Function
 

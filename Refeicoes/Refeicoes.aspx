@@ -126,13 +126,13 @@
             <asp:Label ID="RotuloGrelha" runat="server" Text="Filtro:" />
             <asp:DropDownList ID="cboGrelha" runat="server" onchange="document.getElementById('txtFiltro').value=this.value;" />
             <asp:Label ID="RotuloLinhasPagina" runat="server" Text="Linhas por página:" /> <asp:TextBox ID="txtLinhasPagina" runat="server" Width="40" />
-            <asp:Label ID="Label2" runat="server" Text="Paginação:" />
+            <asp:Label ID="RotuloPaginacaoPosicao" runat="server" Text="Paginação:" />
             <asp:DropDownList ID="cboPaginacaoPosicao" runat="server">
                 <asp:ListItem Value="Bottom" Text="Em baixo" />
                 <asp:ListItem Value="Top" Text="Em cima" />
                 <asp:ListItem Value="TopAndBottom" Text="Em cima e em baixo" />
             </asp:DropDownList>
-            <asp:Label ID="Label3" runat="server" Text="Tipo:" />
+            <asp:Label ID="RotuloPaginacaoTipo" runat="server" Text="Tipo:" />
             <asp:DropDownList ID="cboPaginacaoTipo" runat="server">
                 <asp:ListItem Value="Numeric" Text="Números" />
                 <asp:ListItem Value="NextPrevious" Text="Anterior e seguinte" />

@@ -8,9 +8,9 @@ Partial Public Class Refeicoes
     Protected WithEvents cboGrelha As System.Web.UI.WebControls.DropDownList
     Protected WithEvents RotuloLinhasPagina As System.Web.UI.WebControls.Label
     Protected WithEvents txtLinhasPagina As System.Web.UI.WebControls.TextBox
-    Protected WithEvents Label2 As System.Web.UI.WebControls.Label
+    Protected WithEvents RotuloPaginacaoPosicao As System.Web.UI.WebControls.Label
     Protected WithEvents cboPaginacaoPosicao As System.Web.UI.WebControls.DropDownList
-    Protected WithEvents Label3 As System.Web.UI.WebControls.Label
+    Protected WithEvents RotuloPaginacaoTipo As System.Web.UI.WebControls.Label
     Protected WithEvents cboPaginacaoTipo As System.Web.UI.WebControls.DropDownList
     Protected WithEvents btnGravarOpoes As System.Web.UI.WebControls.ImageButton
     Protected WithEvents pnlOpcoesRodape As System.Web.UI.WebControls.Panel
@@ -114,7 +114,7 @@ Partial Public Class Refeicoes
 
     Private Sub CarregaGrelha(ByVal lngNumeroEmpregado As Long, _
                               ByVal intAno As Integer, _
-                              ByVal dblPesquisar As Boolean)
+                              ByVal blnPesquisar As Boolean)
 
         Dim dtDadosGrelha As New DataTable
 
@@ -237,7 +237,7 @@ Partial Public Class Refeicoes
 
         Dim OLE As New DAL.OLEDB.LigacaoOLEDB
 
-        Dim strDataProximaRefeicao As Date
+        Dim dtDataProximaRefeicao As Date
 
         Dim dtAux As DateTime
         Dim dtInicioRefeicoes As Date
@@ -246,7 +246,7 @@ Partial Public Class Refeicoes
         Dim strSql As String
 
         Try
-            strDataProximaRefeicao = LordaVex.FuncoesWeb.LerCampoTabela("SisConfiguracaoGeral", _
+            dtDataProximaRefeicao = LordaVex.FuncoesWeb.LerCampoTabela("SisConfiguracaoGeral", _
                                                     "DataProximaRefeicao", _
                                                     "Codigo=1", _
                                                     CStr(Now))
@@ -266,7 +266,7 @@ Partial Public Class Refeicoes
                 strSql &= " AND RefeicoesUtente.Efectuada=0" & " AND RefeicoesUtente.TipoRefeicao=" & CLng(Val(cboTipoRefeicao.SelectedValue))
                 strSql &= " ORDER BY RefeicoesUtente.DataHora DESC, RefeicoesUtente.Data DESC"
             Else
-                dtAux = strDataProximaRefeicao
+                dtAux = dtDataProximaRefeicao
                 dtInicioRefeicoes = dtAux
                 dtFimRefeicoes = dtAux
 
