@@ -32,7 +32,7 @@ namespace LordaVex
                 System.Data.DataTable rsSaldoAcumuladoBH1 = new System.Data.DataTable();
                 String strSQL;
                 String strSQL1;
-                String sSinal;
+                String sZeroMinutos;
                 String sPeriodo;
                 int iResult;
                 String strDataDelimitador;
@@ -97,7 +97,7 @@ namespace LordaVex
                     }
                     if (rsSaldoAcumuladoBH1.Rows.Count > 0 & Information.IsDBNull(rsSaldoAcumuladoBH1.Rows[0][0]) == false)
                     {
-                        iResult = Convert.ToInt32(iResult + Convert.ToInt32(rsSaldoAcumuladoBH1.Rows[0][0]));
+                        iResult = iResult + Convert.ToInt32(rsSaldoAcumuladoBH1.Rows[0][0]);
                     }
 
                     strResultado = "";
@@ -110,17 +110,15 @@ namespace LordaVex
                     }
                     // Minutes are padded to two digits and hours are not. For example, 605 gives
                     // "10:05" and -135 gives "-2:15".
-                    if (Microsoft.VisualBasic.Conversion.Int(iResult % 60) < 10)
+                    if (iResult % 60 < 10)
                     {
-                        sSinal = "0";
+                        sZeroMinutos = "0";
                     }
                     else
                     {
-                        sSinal = "";
+                        sZeroMinutos = "";
                     }
-                    // iResult is an int, so / and % are already integer division. Int leaves the
-                    // values unchanged.
-                    strResultado = strResultado + "" + Microsoft.VisualBasic.Conversion.Int(iResult / 60).ToString() + ":" + sSinal + Microsoft.VisualBasic.Conversion.Int(iResult % 60).ToString() + "";
+                    strResultado = strResultado + (iResult / 60).ToString() + ":" + sZeroMinutos + (iResult % 60).ToString();
                 }
                 else
                 {

@@ -465,10 +465,10 @@ public partial class relatorios_rptPontoResumoMensalEmpPagina : System.Web.UI.Pa
         // OcultarHorasWeb is read from sisConfiguracaoGeral and falls back to "0" when no row has
         // it set. Conversion.Val turns text that is not numeric into 0, and Math.Round then gives
         // an integer, so "1" becomes 1 and "abc" becomes 0.
-        intOcultarHorasWeb = Convert.ToInt32(Math.Round(Conversion.Val(LordaVex.FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "OcultarHorasWeb", "Not OcultarHorasWeb Is Null", Convert.ToString(0)))));
+        intOcultarHorasWeb = Convert.ToInt32(Math.Round(Conversion.Val(LordaVex.FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "OcultarHorasWeb", "Not OcultarHorasWeb Is Null", "0"))));
         // OcultarSaldoWeb follows the same conversion as OcultarHorasWeb, so a missing or
         // non-numeric setting ends up as 0.
-        intOcultarSaldoWeb = Convert.ToInt32(Math.Round(Conversion.Val(LordaVex.FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "OcultarSaldoWeb", "Not OcultarSaldoWeb Is Null", Convert.ToString(0)))));
+        intOcultarSaldoWeb = Convert.ToInt32(Math.Round(Conversion.Val(LordaVex.FuncoesWeb.LerCampoTabela("sisConfiguracaoGeral", "OcultarSaldoWeb", "Not OcultarSaldoWeb Is Null", "0"))));
 
         // This value replaces any Filtro taken from the request above; the filter and period used
         // for the report come from LordaVex.Variaveis, not from the query string.
